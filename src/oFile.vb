@@ -48,10 +48,10 @@ Public Class oFile
         aFile = Split(thisFullFileName, "\")
         sFile = aFile(UBound(aFile))
         aExten = Split(sFile, ".")
-        ' Only the part after the first dot is taken: my.file.txt gives Exten file, FileName
-        ' my.txt. A name with no dot throws.
-        m_Exten = aExten(1)
-        m_FileName = Replace(sFile, "." & m_Exten, "")
+        ' The extension is the part after the last dot: my.file.txt gives FileName my.file, Exten
+        ' txt. A name with no dot throws.
+        m_Exten = aExten(UBound(aExten))
+        m_FileName = Left(sFile, Len(sFile) - Len(m_Exten) - 1)
         ' Without a backslash, Path keeps the whole input.
         m_Path = Replace(thisFullFileName, "\" & sFile, "")
     End Sub
