@@ -1,6 +1,4 @@
--- The EM and IPass transaction tables that CreateAllTranLog reads: DataSet2's EMLog and DataSet3's
--- IPassLog. WAL lets the export mark rows sent on a second connection while the first still reads.
-PRAGMA journal_mode = WAL;
+-- The tables that CreateAllTranLog reads: DataSet2's EMLog (EM database), DataSet3's IPassLog (IPass).
 CREATE TABLE EMLog (
     LogTime DATETIME NOT NULL PRIMARY KEY,
     UserID NVARCHAR(10),

@@ -16,7 +16,8 @@ Namespace Global.System.Data.OleDb
         Public Sub New(ByVal connectionString As String)
             Dim builder As New DbConnectionStringBuilder()
             builder.ConnectionString = connectionString
-            Connection = New SqliteConnection("Data Source=" & builder("Data Source").ToString)
+            ' WAL lets CreateAllTranLog mark rows sent on a second connection while the first reads.
+            Connection = New SqliteConnection("Data Source=" & builder("Data Source").ToString & ";Journal Mode=WAL")
         End Sub
 
         Public Sub Open()
