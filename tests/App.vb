@@ -88,9 +88,9 @@ Public Class App
         Loop
     End Sub
 
-    ''' <summary>MainForm's log lines.</summary>
+    ''' <summary>MainForm's log lines, oldest first.</summary>
     Public Shared Function FtpLog() As String()
-        Return OnUI(Function() Forms.MainForm.ListBox1.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
+        Return OnUI(Function() Forms.MainForm.ListBox1.Items.Cast(Of Object).Select(Function(o) o.ToString).Reverse.ToArray)
     End Function
 
     Public Shared Function LogCount(ByVal text As String) As Integer

@@ -42,6 +42,7 @@ Public Class StartTests
         App.OnUI(Sub() App.Forms.frmSockMsg.Close())
         App.OnUI(Sub() App.Main.網路訊息監控ToolStripMenuItem.PerformClick())
         Assert.That(App.OnUI(Function() App.Forms.frmSockMsg.Visible AndAlso App.Forms.frmSockMsg.MdiParent Is App.Main))
+        App.OnUI(Sub() App.Forms.frmSockMsg.WindowState = FormWindowState.Minimized)
     End Sub
 
     <Test>
