@@ -78,7 +78,7 @@ Public Class MainForm
     Public Sub CloseFtpConnect()
         If IsFtpConnect() Then
             AddLog("停止FTP作業")
-            FtpRequest.Abort()
+            FtpRequest?.Abort()
             FtpThread.Abort()
         End If
         FtpThread = Nothing
