@@ -18,9 +18,11 @@ Module Reader
         Return x.ToString("X2")
     End Function
 
-    Function Frame(ByVal data As String) As Byte()
-        Return Encoding.ASCII.GetBytes(STX & data & Lrc(data) & ETX)
-    End Function
+    Sub Send(ByVal stream As NetworkStream, ByVal data As String)
+        Dim frame() As Byte = Encoding.ASCII.GetBytes(STX & data & Lrc(data) & ETX)
+        stream.Write(frame, 0, frame.Length)
+        Console.WriteLine("sent " & data)
+    End Sub
 
     Function Main(ByVal args() As String) As Integer
         If args.Length < 3 OrElse args(2).Length <> 6 Then
@@ -45,13 +47,9 @@ Module Reader
                         Dim ok As Boolean = Lrc(body) = data.Substring(data.Length - 2)
                         Console.WriteLine("received " & data & " LRC " & If(ok, "OK", "WRONG"))
                         If body.StartsWith("010802") Then
-                            Dim reply As String = "010900" & (hexVersion.Length \ 2).ToString("X4") & hexVersion
-                            stream.Write(Frame(reply), 0, Frame(reply).Length)
-                            Console.WriteLine("sent " & reply)
+                            Send(stream, "010900" & (hexVersion.Length \ 2).ToString("X4") & hexVersion)
                             Threading.Thread.Sleep(1000)
-                            Dim final As String = "012303" & body.Substring(6, 12)
-                            stream.Write(Frame(final), 0, Frame(final).Length)
-                            Console.WriteLine("sent " & final)
+                            Send(stream, "012303" & body.Substring(6, 12))
                         End If
                     Next
                 Loop
