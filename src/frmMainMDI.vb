@@ -208,6 +208,8 @@ Public Class frmMainMDI
             myTcpListener.Start()
             Do
                 Dim tmpClient As New MyTcpClientConnection(myTcpListener.AcceptSocket, 0)
+                AddHandler tmpClient.LineReceived, AddressOf OnLineReceived
+                AddHandler tmpClient.DisConn, AddressOf ClientDisConn
                 Try
                     strKey = tmpClient.State.ToString
 
@@ -226,9 +228,6 @@ Public Class frmMainMDI
                     MsgBox("StartListen error = " & ex.Message.ToString)
                     Continue Do
                 End Try
-
-                AddHandler tmpClient.LineReceived, AddressOf OnLineReceived
-                AddHandler tmpClient.DisConn, AddressOf ClientDisConn
 
             Loop While ListenerService
         Catch ex As Exception
