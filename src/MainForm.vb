@@ -18,12 +18,9 @@ Public Class MainForm
     ''' </summary>
     Public TranDate As Date
 
-    ''' <summary>
-    ''' The newest line goes on top, so it stays in view without scrolling: under Mono a scroll can
-    ''' hang the UI thread while frmMainMDI's FTP thread runs DoEvents.
-    ''' </summary>
     Public Sub AddConnectionLogInformation2(ByVal newText As String)
-        ListBox1.Items.Insert(0, newText)
+        ListBox1.Items.Add(newText)
+        ListBox1.TopIndex = ListBox1.Items.Count - 1
     End Sub
 
     Private Sub AddLog(ByVal newText As String)

@@ -437,14 +437,14 @@ Public Class frmMainMDI
                                     Case "FinalMsg"
                                         '最終封包，開始上傳
                                         NeedSkipFtp = True
-                                        Timer_FtpQueue.Enabled = True
+                                        Me.Invoke(New MethodInvoker(Sub() Timer_FtpQueue.Enabled = True))
 
                                         UpdateUIFTP(sTask.Split("?")(1)) '啟動上傳
 
                                     Case "UpdateBL"
                                         '傳送黑名單
                                         NeedSkipFtp = True
-                                        Timer_FtpQueue.Enabled = True
+                                        Me.Invoke(New MethodInvoker(Sub() Timer_FtpQueue.Enabled = True))
 
                                         If MainForm.Visible = False Then
                                             Thread.Sleep(1000)
@@ -464,7 +464,6 @@ Public Class frmMainMDI
                         End If
 
                     End If
-                    System.Windows.Forms.Application.DoEvents()
                     System.Threading.Thread.Sleep(10)
                 Catch ex As Exception
                 End Try

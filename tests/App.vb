@@ -90,7 +90,7 @@ Public Class App
 
     ''' <summary>MainForm's log lines, oldest first.</summary>
     Public Shared Function FtpLog() As String()
-        Return OnUI(Function() Forms.MainForm.ListBox1.Items.Cast(Of Object).Select(Function(o) o.ToString).Reverse.ToArray)
+        Return OnUI(Function() Forms.MainForm.ListBox1.Items.Cast(Of Object).Select(Function(o) o.ToString).ToArray)
     End Function
 
     Public Shared Function LogCount(ByVal text As String) As Integer
