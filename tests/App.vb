@@ -72,12 +72,19 @@ Public Class App
         End Get
     End Property
 
+    ''' <summary>Runs f on the UI thread; fails, rather than waiting for ever, when that thread hangs.</summary>
     Public Shared Function OnUI(Of T)(ByVal f As Func(Of T)) As T
-        Return CType(Main.Invoke(f), T)
+        If Not Main.InvokeRequired Then Return f()
+        Dim result As IAsyncResult = Main.BeginInvoke(f)
+        Assert.That(result.AsyncWaitHandle.WaitOne(60000), "the UI thread did not answer for a minute")
+        Return CType(Main.EndInvoke(result), T)
     End Function
 
     Public Shared Sub OnUI(ByVal a As Action)
-        Main.Invoke(a)
+        OnUI(Function()
+                 a()
+                 Return True
+             End Function)
     End Sub
 
     Public Shared Sub WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Integer, Optional ByVal what As String = "condition")
@@ -105,8 +112,8 @@ Public Class App
     ''' <summary>Runs the card reader stand-in against ReaderPort until it hangs up; returns what it printed.</summary>
     Public Shared Function RunReader(ByVal version As String) As String
         Dim reader As Process = Process.Start(New ProcessStartInfo("mono", Path.Combine(TestContext.CurrentContext.TestDirectory, "Reader.exe") & " 127.0.0.1 " & gReaderPort & " " & version) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        If Not reader.WaitForExit(60000) Then reader.Kill()
         Dim output As String = reader.StandardOutput.ReadToEnd
-        reader.WaitForExit()
         Return output
     End Function
 
