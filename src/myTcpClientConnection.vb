@@ -65,6 +65,9 @@ Public Class MyTcpClientConnection
     Private sPTbl As String = ""
     Private sPTbyte As String
     Private ConnTime As String = ""
+    ' The remote endpoint as read when the connection is made, so State and ConnectIP still answer
+    ' once a hang-up has closed the socket.
+    Private sRemoteEP As String
 
     Private sPrintParam1 As String = ""
     Private sPrintParam2 As String = ""
@@ -84,6 +87,9 @@ Public Class MyTcpClientConnection
     Private iCheckFlag As Integer = 0
     Private sJobIDSN As String
     Private sJobIDSN2 As Integer
+    ' One decoder per connection for receive modes 0 and 2, so multibyte characters survive a split.
+    Private utf8Decoder As System.Text.Decoder = System.Text.Encoding.UTF8.GetDecoder
+    Private defaultDecoder As System.Text.Decoder = System.Text.Encoding.Default.GetDecoder
 
     ''' <summary>
     ''' Created with the object and started once at the end of the constructor, whatever RecMode is.
@@ -290,14 +296,13 @@ Public Class MyTcpClientConnection
     Public ReadOnly Property State As String
         Get
 
-            ' RemoteEndPoint throws once the socket is closed, so read this only while connected.
-            Return mobjSocket.RemoteEndPoint.ToString
+            Return sRemoteEP
         End Get
     End Property
     '   傳回來源位置
     Public ReadOnly Property ConnectIP As String
         Get
-            Return (mobjSocket.RemoteEndPoint.ToString)
+            Return sRemoteEP
         End Get
     End Property
     '   断线状态标示
@@ -375,6 +380,10 @@ Public Class MyTcpClientConnection
     Sub New(ByVal client As Socket, ByVal RecMode As Integer)
         MyBase.New()
         disposed = False
+        Try
+            sRemoteEP = client.RemoteEndPoint.ToString
+        Catch ex As Exception
+        End Try
 
         Select Case RecMode
             Case 0
@@ -437,8 +446,11 @@ Public Class MyTcpClientConnection
                         mobjSocket.BeginSend(sendBuffer, 0, sendBuffer.Length, SocketFlags.None, Nothing, Nothing)
                     Catch oException As Exception
                         RaiseEvent DisConn(Now & " SendData  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
-                        ' Unlike modes 1 and 2, this path leaves the ClientList entry in place.
-                        Call UnLoadSocket()
+                        Try
+                            ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
+                            Call UnLoadSocket()
+                        Catch oex As Exception
+                        End Try
                     End Try
 
                 Case 1
@@ -451,10 +463,10 @@ Public Class MyTcpClientConnection
                     Catch oException As Exception
                         RaiseEvent DisConn(Now & " SendData  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
                         Try
-                            ' The entry is removed by the remote endpoint text, which can only be
-                            ' read while the socket is open, so Remove must come before
-                            ' UnLoadSocket.
-                            ClientList.Remove(mobjSocket.RemoteEndPoint.ToString)
+                            ' The entry is keyed by the reader's IP, taken from the remote
+                            ' endpoint, which can only be read while the socket is open, so Remove
+                            ' must come before UnLoadSocket.
+                            ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
                             Call UnLoadSocket()
                         Catch oex As Exception
                             '   在管理員介面有刪除過此socket時會跑這邊
@@ -470,7 +482,7 @@ Public Class MyTcpClientConnection
                     Catch oException As Exception
                         RaiseEvent DisConn(Now & " SendData  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
                         Try
-                            ClientList.Remove(mobjSocket.RemoteEndPoint.ToString)
+                            ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
                             Call UnLoadSocket()
                         Catch oex As Exception
                             '   在管理員介面有刪除過此socket時會跑這邊
@@ -493,7 +505,7 @@ Public Class MyTcpClientConnection
 
             iRecv = mobjSocket.EndReceive(ar)
             ' Zero bytes means the client shut down its side. No new BeginReceive is posted, so
-            ' reading stops; this path leaves the socket open and the ClientList entry in place.
+            ' reading stops; the entry leaves ClientList and the socket is closed.
             If iRecv < 1 Then
                 ' 用戶端告訴 Server 他要關閉連線.
                 ' 所以這時 Server 應該關閉他的這一邊.
@@ -501,11 +513,18 @@ Public Class MyTcpClientConnection
                 ' 這邊會收到以下的例外：
                 '「由於用戶端主機的硬體或軟體偵測到連線中斷, 所以終止此連線」
                 RaiseEvent DisConn(Now & " Client" & " 來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷")
+                Try
+                    ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
+                    Call UnLoadSocket()
+                Catch oex As Exception
+                End Try
 
             Else
                 '   無論用戶端傳來的是什麼資料.
                 '   現在一定會是一個字串.
-                sRecv = System.Text.Encoding.UTF8.GetString(readBuffer, 0, iRecv)
+                ' The decoder keeps a character split across two receives until its last byte comes.
+                Dim chars(utf8Decoder.GetCharCount(readBuffer, 0, iRecv)) As Char
+                sRecv = New String(chars, 0, utf8Decoder.GetChars(readBuffer, 0, iRecv, chars, 0))
                 ' Handlers run on the receive callback thread, and the next BeginReceive is posted
                 ' only after they return, so a slow handler holds up reading.
                 RaiseEvent LineReceived(Me, sRecv)
@@ -518,9 +537,12 @@ Public Class MyTcpClientConnection
             End If
 
         Catch oException As Exception
-            RaiseEvent DisConn(Now & " StreamReceiver  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
             Try
-                ClientList.Remove(mobjSocket.RemoteEndPoint.ToString)
+                RaiseEvent DisConn(Now & " StreamReceiver  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
+            Catch ex2 As Exception
+            End Try
+            Try
+                ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
                 Call UnLoadSocket()
             Catch oex As Exception
                 '   在管理員介面有刪除過此socket時會跑這邊
@@ -535,8 +557,7 @@ Public Class MyTcpClientConnection
         Try
 
             iRecv = mobjSocket.EndReceive(ar)
-            ' Zero bytes: reading stops and the entry leaves ClientList, but the socket is not
-            ' closed here.
+            ' Zero bytes: reading stops, the entry leaves ClientList and the socket is closed.
             If iRecv < 1 Then
                 ' 用戶端告訴 Server 他要關閉連線.
                 ' 所以這時 Server 應該關閉他的這一邊.
@@ -545,7 +566,8 @@ Public Class MyTcpClientConnection
                 '「由於用戶端主機的硬體或軟體偵測到連線中斷, 所以終止此連線」
                 RaiseEvent DisConn(Now & " Client" & " 來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷")
                 Try
-                    ClientList.Remove(mobjSocket.RemoteEndPoint.ToString)
+                    ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
+                    Call UnLoadSocket()
                 Catch oex As Exception
                 End Try
 
@@ -570,7 +592,7 @@ Public Class MyTcpClientConnection
             End Try
 
             Try
-                ClientList.Remove(mobjSocket.RemoteEndPoint.ToString)
+                ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
                 Call UnLoadSocket()
             Catch oex As Exception
                 '   在管理員介面有刪除過此socket時會跑這邊
@@ -587,8 +609,7 @@ Public Class MyTcpClientConnection
         Try
 
             iRecv = mobjSocket.EndReceive(ar)
-            ' Zero bytes: reading stops and the entry leaves ClientList, but the socket is not
-            ' closed here.
+            ' Zero bytes: reading stops, the entry leaves ClientList and the socket is closed.
             If iRecv < 1 Then
                 ' 用戶端告訴 Server 他要關閉連線.
                 ' 所以這時 Server 應該關閉他的這一邊.
@@ -597,13 +618,15 @@ Public Class MyTcpClientConnection
                 '「由於用戶端主機的硬體或軟體偵測到連線中斷, 所以終止此連線」
                 RaiseEvent DisConn(Now & " Client" & " 來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷")
                 Try
-                    ClientList.Remove(mobjSocket.RemoteEndPoint.ToString)
+                    ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
+                    Call UnLoadSocket()
                 Catch oex As Exception
                 End Try
             Else
                 '   無論用戶端傳來的是什麼資料.
                 '   現在一定會是一個字串.
-                sRecv = System.Text.Encoding.Default.GetString(readBuffer, 0, iRecv).ToString
+                Dim chars(defaultDecoder.GetCharCount(readBuffer, 0, iRecv)) As Char
+                sRecv = New String(chars, 0, defaultDecoder.GetChars(readBuffer, 0, iRecv, chars, 0))
                 RaiseEvent LineReceived(Me, sRecv)
 
                 ' 繼續展延這個非同步接收的動作
@@ -617,7 +640,7 @@ Public Class MyTcpClientConnection
                 RaiseEvent DisConn(Now & " StreamReceiver3  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
                 ' This shares one Try with the DisConn line, so a failure reading RemoteEndPoint
                 ' there skips Remove and UnLoadSocket.
-                ClientList.Remove(mobjSocket.RemoteEndPoint.ToString)
+                ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
                 Call UnLoadSocket()
             Catch oex As Exception
                 '   在管理員介面有刪除過此socket時會跑這邊

@@ -27,8 +27,22 @@ Public Class StartTests
         Dim sent As Date = Date.ParseExact(m.Groups(1).Value, "yyMMddHHmmss", Nothing)
         Assert.That(Math.Abs((Now - sent).TotalSeconds), [Is].LessThan(60))
         Assert.That(CInt(m.Groups(2).Value), [Is].EqualTo(Weekday(sent, FirstDayOfWeek.Monday)))
-        Assert.That(ClientList.Contains("127.0.0.1"))
         Assert.That(MonitorRows.Skip(rows).First, Does.StartWith("127.0.0.1|").And.Contains("|建立連線|"))
+    End Sub
+
+    <Test>
+    Public Sub AReaderThatHangsUpIsClosedAndUnregistered()
+        App.WaitFor(Function() Not ClientList.Contains("127.0.0.1"), 15, "earlier readers to leave ClientList")
+        Using client As New Net.Sockets.TcpClient("127.0.0.1", gReaderPort)
+            Dim stream As Net.Sockets.NetworkStream = client.GetStream
+            stream.ReadTimeout = 15000
+            Dim buffer(1023) As Byte
+            Assert.That(Text.Encoding.ASCII.GetString(buffer, 0, stream.Read(buffer, 0, buffer.Length)), Does.StartWith(ChrW(2) & "010802"))
+            Assert.That(ClientList.Contains("127.0.0.1"))
+            client.Client.Shutdown(Net.Sockets.SocketShutdown.Send)
+            Assert.That(stream.Read(buffer, 0, buffer.Length), [Is].EqualTo(0), "the program closes its side")
+        End Using
+        App.WaitFor(Function() Not ClientList.Contains("127.0.0.1"), 15, "the entry to leave ClientList")
     End Sub
 
     <Test>
