@@ -616,8 +616,12 @@ Public Class frmMainMDI
 
     Private Sub 手動產生交易檔ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 手動產生交易檔ToolStripMenuItem.Click
         '手動產生交易檔
-        CreateAllTranLog()
-        MsgBox("手動產生交易檔完成!", vbInformation, "成功")
+        Try
+            CreateAllTranLog()
+            MsgBox("手動產生交易檔完成!", vbInformation, "成功")
+        Catch ex As Exception
+            MsgBox("CreateAllTranLog error = " & ex.Message.ToString, vbCritical)
+        End Try
     End Sub
 
     Public Sub CreateAllTranLog()
@@ -638,14 +642,14 @@ Public Class frmMainMDI
         Dim emConn2 As New OleDbConnection(strEMCS)
         Dim iPassConn As New OleDbConnection(strIPassCS)
         Dim iPassConn2 As New OleDbConnection(strIPassCS)
-        emConn.Open()
-        emConn2.Open()
-        iPassConn.Open()
-        iPassConn2.Open()
-
-        Dim cmd As New OleDbCommand(sql, emConn)
-        Dim cmd2 As New OleDbCommand(sql2, iPassConn)
         Try
+            emConn.Open()
+            emConn2.Open()
+            iPassConn.Open()
+            iPassConn2.Open()
+
+            Dim cmd As New OleDbCommand(sql, emConn)
+            Dim cmd2 As New OleDbCommand(sql2, iPassConn)
 
             Dim drShift As OleDbDataReader = cmd.ExecuteReader
             While drShift.Read()
@@ -689,10 +693,15 @@ Public Class frmMainMDI
             StartCopyLogFile()
 
         Catch ex As Exception
-
+            Throw
         Finally
             gIsCreateLog = False
-
+            objWriter.Close()
+            objWriter2.Close()
+            emConn.Close()
+            emConn2.Close()
+            iPassConn.Close()
+            iPassConn2.Close()
         End Try
 
     End Sub

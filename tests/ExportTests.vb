@@ -35,20 +35,36 @@ Public Class ExportTests
         Next
     End Sub
 
+    <Test>
+    Public Sub ExportReportsADatabaseError()
+        strEMCS = "Data Source=" & Path.Combine(Path.GetTempPath, "xcf-empty.db")
+        strIPassCS = strEMCS
+        App.Main.BeginInvoke(New Action(Sub() App.Main.手動產生交易檔ToolStripMenuItem.PerformClick()))
+        Assert.That(MessageBoxText, Does.Contain("|CreateAllTranLog error = ").And.Contains("EMLog"))
+        ' The next export's log files are named for a later second.
+        Threading.Thread.Sleep(1100)
+    End Sub
+
     ''' <summary>Runs 手動產生交易檔, checks and closes its message box; returns the new EM and IPass files.</summary>
     Private Shared Function Export() As String()
         Dim day As String = App.Folder("RDLog\" & Now.ToString("yyyyMMdd"))
         Dim before As String() = If(Directory.Exists(day), Directory.GetFiles(day), {})
         App.Main.BeginInvoke(New Action(Sub() App.Main.手動產生交易檔ToolStripMenuItem.PerformClick()))
-        Dim box As Form = Nothing
-        App.WaitFor(Function()
-                        box = App.OnUI(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "成功"))
-                        Return box IsNot Nothing
-                    End Function, 20, "the message box")
-        Assert.That(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box), [Is].EqualTo("手動產生交易檔完成!"))
-        App.OnUI(Sub() box.Close())
+        Assert.That(MessageBoxText, [Is].EqualTo("成功|手動產生交易檔完成!"))
         Dim added As String() = Directory.GetFiles(day).Except(before).ToArray
         Return {added.Single(Function(f) f.Contains("_EM_")), added.Single(Function(f) f.Contains("_IPass_"))}
+    End Function
+
+    ''' <summary>Waits for a message box, closes it and returns its title and text, joined by |.</summary>
+    Private Shared Function MessageBoxText() As String
+        Dim box As Form = Nothing
+        App.WaitFor(Function()
+                        box = App.OnUI(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType.Name = "MessageBoxForm"))
+                        Return box IsNot Nothing
+                    End Function, 20, "the message box")
+        Dim text As String = box.Text & "|" & box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box).ToString
+        App.OnUI(Sub() box.Close())
+        Return text
     End Function
 
     Private Shared Function Sqlite(ByVal db As String, ByVal sql As String) As String
