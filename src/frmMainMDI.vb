@@ -591,7 +591,7 @@ Public Class frmMainMDI
         If FI.Exists Then
             Dim fs As FileStream = File.Open(FI.FullName, FileMode.Open, FileAccess.Read)
             Dim sr As StreamReader = New StreamReader(fs)
-            If sr.Read Then
+            If sr.Peek >= 0 Then
                 Dim a As String = sr.ReadLine
                 If InStr(a, ".BA2") <> 0 Then
                     gBL_Version = a.Split("_")(1).Split(".")(0)

@@ -33,7 +33,7 @@ Public Class oFile
 
     Public ReadOnly Property FullFileName() As String
         Get
-            FullFileName = m_Path & "\" & m_FileName & "." & m_Exten
+            FullFileName = m_Path & "\" & m_FileName & IIf(m_Exten = "", "", "." & m_Exten)
         End Get
     End Property
 
@@ -49,9 +49,14 @@ Public Class oFile
         sFile = aFile(UBound(aFile))
         aExten = Split(sFile, ".")
         ' The extension is the part after the last dot: my.file.txt gives FileName my.file, Exten
-        ' txt. A name with no dot throws.
-        m_Exten = aExten(UBound(aExten))
-        m_FileName = Left(sFile, Len(sFile) - Len(m_Exten) - 1)
+        ' txt. A name with no dot has no Exten.
+        If UBound(aExten) > 0 Then
+            m_Exten = aExten(UBound(aExten))
+            m_FileName = Left(sFile, Len(sFile) - Len(m_Exten) - 1)
+        Else
+            m_Exten = ""
+            m_FileName = sFile
+        End If
         ' Without a backslash, Path keeps the whole input.
         m_Path = Replace(thisFullFileName, "\" & sFile, "")
     End Sub

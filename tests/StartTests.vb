@@ -87,6 +87,8 @@ Public Class StartTests
         Dim f As New oFile("C:\RDLog\my.file.txt")
         Assert.That({f.Path, f.FileName, f.Exten}, [Is].EqualTo({"C:\RDLog", "my.file", "txt"}))
         Assert.That(f.FullFileName, [Is].EqualTo("C:\RDLog\my.file.txt"))
+        f = New oFile("C:\RDLog\BLCNAME")
+        Assert.That({f.Path, f.FileName, f.Exten, f.FullFileName}, [Is].EqualTo({"C:\RDLog", "BLCNAME", "", "C:\RDLog\BLCNAME"}))
     End Sub
 
     ''' <summary>The monitor's rows, each as its five cells joined by |.</summary>
