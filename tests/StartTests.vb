@@ -43,6 +43,17 @@ Public Class StartTests
             Assert.That(stream.Read(buffer, 0, buffer.Length), [Is].EqualTo(0), "the program closes its side")
         End Using
         App.WaitFor(Function() Not ClientList.Contains("127.0.0.1"), 15, "the entry to leave ClientList")
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        For Each mode As Integer In {1, 2}
+            Using client As New Net.Sockets.TcpClient("127.0.0.1", CType(listener.LocalEndpoint, Net.IPEndPoint).Port)
+                Dim connection As New MyTcpClientConnection(listener.AcceptSocket, mode)
+                client.Client.Shutdown(Net.Sockets.SocketShutdown.Send)
+                client.Client.ReceiveTimeout = 15000
+                Assert.That(client.Client.Receive(New Byte(0) {}), [Is].EqualTo(0), "receive mode " & mode & " closes its side")
+            End Using
+        Next
+        listener.Stop()
     End Sub
 
     <Test>
