@@ -303,8 +303,8 @@ Public Class frmMainMDI
                         Case "0900"
                             bType = "校時指令執行成功"
                             Try
-                                Dim eeee As String = Mid(newText, 13, 1) & Mid(newText, 15, 1) & Mid(newText, 17, 1) & Mid(newText, 19, 1) & Mid(newText, 21, 1) & Mid(newText, 23, 1)
-                                If eeee <> gBL_Version And gBL_Version <> "" Then
+                                Dim sReaderBLVersion As String = Mid(newText, 13, 1) & Mid(newText, 15, 1) & Mid(newText, 17, 1) & Mid(newText, 19, 1) & Mid(newText, 21, 1) & Mid(newText, 23, 1)
+                                If sReaderBLVersion <> gBL_Version And gBL_Version <> "" Then
                                     If Not ReaderBLList.Contains(sender.ConnectIP.ToString.Split(":")(0)) Or ReaderBLList(sender.ConnectIP.ToString.Split(":")(0)) <> gBL_Version Then
                                         Ftp_Queue.Enqueue("UpdateBL?" & sender.ConnectIP.ToString.Split(":")(0).ToString)
                                         If Not ReaderBLList.Contains(sender.ConnectIP.ToString.Split(":")(0)) Then
@@ -377,17 +377,17 @@ Public Class frmMainMDI
             MsgBox(ex.Message.ToString)
         End Try
     End Sub
-    Public Function LRC_STR(ByVal Str_Renamed As String) As String
+    Public Function LRC_STR(ByVal sHex As String) As String
         Dim pp As Double, LRCvalue As Short
         LRCvalue = 0
-        For pp = 1 To Len(Str_Renamed) Step 2
-            LRCvalue = LRCvalue Xor Val("&H" & Mid$(Str_Renamed, pp, 2))
+        For pp = 1 To Len(sHex) Step 2
+            LRCvalue = LRCvalue Xor Val("&H" & Mid$(sHex, pp, 2))
         Next pp
         LRC_STR = Mid$(Hex$(LRCvalue + 256), 2, 2)
     End Function
 
-    Public Function FillZero(ByRef Str_Renamed As String, ByRef Qty As Short) As String
-        FillZero = Microsoft.VisualBasic.Right(New String("0", Qty) & Trim(Str_Renamed), Qty)
+    Public Function FillZero(ByRef sValue As String, ByRef Qty As Short) As String
+        FillZero = Microsoft.VisualBasic.Right(New String("0", Qty) & Trim(sValue), Qty)
     End Function
 
     Private Sub 網路訊息監控ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 網路訊息監控ToolStripMenuItem.Click
@@ -408,7 +408,7 @@ Public Class frmMainMDI
     End Sub
 
     Private Sub StartFtp()
-        Dim LastID As Integer
+        Dim WaitCount As Integer
 
         Try
             Do
@@ -416,18 +416,18 @@ Public Class frmMainMDI
                     If Ftp_Queue.Count <> 0 And NeedSkipFtp = False Then
                         Call UpdateUIFTPConnected()
                         If gIsFtpConnected Then
-                            UpdateUIMsg(Now.ToString("yyyy/MM/dd HH:mm:ss") & vbTab & "等待FTP完成 " & LastID & "次")
-                            LastID = LastID + 1
-                            If LastID <= 4 Then
+                            UpdateUIMsg(Now.ToString("yyyy/MM/dd HH:mm:ss") & vbTab & "等待FTP完成 " & WaitCount & "次")
+                            WaitCount = WaitCount + 1
+                            If WaitCount <= 4 Then
                                 Thread.Sleep(5000)
                             Else
                                 Call UpdateUIFTPClose()
-                                If LastID > 10 Then
-                                    LastID = 0
+                                If WaitCount > 10 Then
+                                    WaitCount = 0
                                 End If
                             End If
                         Else
-                            LastID = 0
+                            WaitCount = 0
                             Dim sTask As String
                             Try
                                 sTask = Ftp_Queue.Dequeue.ToString

@@ -86,7 +86,7 @@ Public Class MyTcpClientConnection
     Private CheckStateService As Boolean  '確定是否連線通過正常..
     Private iCheckFlag As Integer = 0
     Private sJobIDSN As String
-    Private sJobIDSN2 As Integer
+    Private iJobIDSN2 As Integer
     ' One decoder per connection for receive modes 0 and 2, so multibyte characters survive a split.
     Private utf8Decoder As System.Text.Decoder = System.Text.Encoding.UTF8.GetDecoder
     Private defaultDecoder As System.Text.Decoder = System.Text.Encoding.Default.GetDecoder
@@ -218,10 +218,10 @@ Public Class MyTcpClientConnection
     End Property
     Public Property JobIDSN2 As Integer
         Get
-            Return sJobIDSN2
+            Return iJobIDSN2
         End Get
         Set(ByVal value As Integer)
-            sJobIDSN2 = value
+            iJobIDSN2 = value
         End Set
     End Property
     Public Property PrintParam2 As String
@@ -393,7 +393,7 @@ Public Class MyTcpClientConnection
                     mobjSocket = client
                     '   開始異步接收Socket的請求
                     mobjSocket.BeginReceive(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, AddressOf StreamReceiver, Nothing)
-                Catch ans As Exception
+                Catch ex As Exception
                     ' No caller can have attached a handler while the constructor runs, so this
                     ' DisConn reaches no listener.
                     RaiseEvent DisConn("MyTcpClientConnection 產生錯誤")
@@ -406,7 +406,7 @@ Public Class MyTcpClientConnection
                     mobjSocket = client
                     '   開始異步接收Socket的請求
                     mobjSocket.BeginReceive(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, AddressOf StreamReceiver2, Nothing)
-                Catch ans As Exception
+                Catch ex As Exception
                     RaiseEvent DisConn("MyTcpClientConnection 產生錯誤")
                 End Try
 
@@ -417,7 +417,7 @@ Public Class MyTcpClientConnection
                     mobjSocket = client
                     '   開始異步接收Socket的請求
                     mobjSocket.BeginReceive(readBuffer, 0, READ_BUFFER_SIZE, SocketFlags.None, AddressOf StreamReceiver3, Nothing)
-                Catch ans As Exception
+                Catch ex As Exception
                     RaiseEvent DisConn("MyTcpClientConnection 產生錯誤")
                 End Try
 
