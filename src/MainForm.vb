@@ -18,7 +18,7 @@ Public Class MainForm
     ''' </summary>
     Public TranDate As Date
 
-    Public Sub AddConnectionLogInformation2(ByVal newText As String)
+    Public Sub AddConnectionLogInformation(ByVal newText As String)
         ListBox1.Items.Add(newText)
         ListBox1.TopIndex = ListBox1.Items.Count - 1
     End Sub
@@ -26,9 +26,9 @@ Public Class MainForm
     Private Sub AddLog(ByVal newText As String)
         newText = Now.ToString("yyyy/MM/dd HH:mm:ss") & vbTab & newText
         If Me.InvokeRequired Then
-            Me.BeginInvoke(New Action(Of String)(AddressOf AddConnectionLogInformation2), newText)
+            Me.BeginInvoke(New Action(Of String)(AddressOf AddConnectionLogInformation), newText)
         Else
-            AddConnectionLogInformation2(newText)
+            AddConnectionLogInformation(newText)
         End If
     End Sub
 
@@ -39,7 +39,7 @@ Public Class MainForm
     End Sub
 
     '交易檔FTP
-    Public Sub SetParam4()
+    Public Sub SetParamTranFTP()
         SetParam(gTranFTP_IP, gTranFTP_ID, gTranFTP_PW)
     End Sub
 

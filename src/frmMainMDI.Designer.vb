@@ -32,7 +32,7 @@ Partial Class frmMainMDI
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.工具ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.網路訊息監控ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.TestToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.重新上傳交易檔案ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.手動產生交易檔ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
         Me.手動即時上傳交易檔ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -81,7 +81,7 @@ Partial Class frmMainMDI
         '
         '工具ToolStripMenuItem
         '
-        Me.工具ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.網路訊息監控ToolStripMenuItem, Me.TestToolStripMenuItem, Me.手動產生交易檔ToolStripMenuItem, Me.ToolStripMenuItem1, Me.手動即時上傳交易檔ToolStripMenuItem})
+        Me.工具ToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.網路訊息監控ToolStripMenuItem, Me.重新上傳交易檔案ToolStripMenuItem, Me.手動產生交易檔ToolStripMenuItem, Me.ToolStripMenuItem1, Me.手動即時上傳交易檔ToolStripMenuItem})
         Me.工具ToolStripMenuItem.Name = "工具ToolStripMenuItem"
         Me.工具ToolStripMenuItem.Size = New System.Drawing.Size(58, 20)
         Me.工具ToolStripMenuItem.Text = "工具(&T)"
@@ -92,11 +92,11 @@ Partial Class frmMainMDI
         Me.網路訊息監控ToolStripMenuItem.Size = New System.Drawing.Size(182, 22)
         Me.網路訊息監控ToolStripMenuItem.Text = "網路訊息監控 "
         '
-        'TestToolStripMenuItem
+        '重新上傳交易檔案ToolStripMenuItem
         '
-        Me.TestToolStripMenuItem.Name = "TestToolStripMenuItem"
-        Me.TestToolStripMenuItem.Size = New System.Drawing.Size(182, 22)
-        Me.TestToolStripMenuItem.Text = "重新上傳交易檔案"
+        Me.重新上傳交易檔案ToolStripMenuItem.Name = "重新上傳交易檔案ToolStripMenuItem"
+        Me.重新上傳交易檔案ToolStripMenuItem.Size = New System.Drawing.Size(182, 22)
+        Me.重新上傳交易檔案ToolStripMenuItem.Text = "重新上傳交易檔案"
         '
         '手動產生交易檔ToolStripMenuItem
         '
@@ -158,7 +158,7 @@ Partial Class frmMainMDI
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents 工具ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 網路訊息監控ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 重新上傳交易檔案ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Timer_FtpQueue As System.Windows.Forms.Timer
     Friend WithEvents 設定SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents 手動產生交易檔ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

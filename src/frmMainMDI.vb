@@ -401,7 +401,7 @@ Public Class frmMainMDI
 
     End Sub
 
-    Private Sub TestToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TestToolStripMenuItem.Click
+    Private Sub 重新上傳交易檔案ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 重新上傳交易檔案ToolStripMenuItem.Click
         '選日期進行補傳
         frmSelDate.ShowDialog()
 
@@ -522,7 +522,7 @@ Public Class frmMainMDI
                 Me.Invoke(d, New Object() {newText})
             Else
                 Try
-                    MainForm.AddConnectionLogInformation2(newText)
+                    MainForm.AddConnectionLogInformation(newText)
                 Catch ex As Exception
                 End Try
 
@@ -717,7 +717,7 @@ Public Class frmMainMDI
         gConnSuccess = False '強制連線
         gCheckNeedTran = False '強制立即傳輸交易檔
 
-        Call MainForm.SetParam4()
+        Call MainForm.SetParamTranFTP()
         MainForm.Connect()
         MainForm.TimerLogFTP.Tag = "0"
         MainForm.TimerLogFTP.Interval = 2000

@@ -60,7 +60,7 @@ Public Class TranUploadTests
 
     ''' <summary>重新上傳交易檔案: picks the day in frmSelDate and presses 確定.</summary>
     Private Shared Sub ChooseDate(ByVal day As Date)
-        App.Main.BeginInvoke(New Action(Sub() App.Main.TestToolStripMenuItem.PerformClick()))
+        App.Main.BeginInvoke(New Action(Sub() App.Main.重新上傳交易檔案ToolStripMenuItem.PerformClick()))
         App.WaitFor(Function() App.OnUI(Function() App.Forms.frmSelDate.Visible), 10, "frmSelDate")
         App.OnUI(Sub()
                      App.Forms.frmSelDate.DateTimePicker1.Value = day
