@@ -90,7 +90,7 @@ Public Class frmMainMDI
         Try
             ListenerService = False
         Catch ex As Exception
-            EvLog.WriteEntry(ex.Message.ToString)
+            EvLog.WriteEntry(ex.Message)
         Finally
             Try
                 myThread.Abort()
@@ -119,7 +119,7 @@ Public Class frmMainMDI
             EvLog.MaximumKilobytes = 102400
             EvLog.ModifyOverflowPolicy(OverflowAction.OverwriteOlder, 7)
         Catch ex As Exception
-            EvLog.WriteEntry(ex.Message.ToString)
+            EvLog.WriteEntry(ex.Message)
         End Try
 
 
@@ -128,7 +128,7 @@ Public Class frmMainMDI
             myThread = New Thread(AddressOf StartListen)
             myThread.Start()
         Catch ex As Exception
-            EvLog.WriteEntry(ex.Message.ToString)
+            EvLog.WriteEntry(ex.Message)
         End Try
         Try
             FtpThread = New Thread(AddressOf StartFtp)
@@ -211,7 +211,7 @@ Public Class frmMainMDI
                 AddHandler tmpClient.LineReceived, AddressOf OnLineReceived
                 AddHandler tmpClient.DisConn, AddressOf ClientDisConn
                 Try
-                    strKey = tmpClient.State.ToString
+                    strKey = tmpClient.State
 
                     If Not ClientList.Contains(strKey.Split(":")(0)) Then
                         ClientList.Add(strKey.Split(":")(0), tmpClient)
@@ -225,19 +225,19 @@ Public Class frmMainMDI
                     End If
 
                 Catch ex As Exception
-                    MsgBox("StartListen error = " & ex.Message.ToString)
+                    MsgBox("StartListen error = " & ex.Message)
                     Continue Do
                 End Try
 
             Loop While ListenerService
         Catch ex As Exception
-            MsgBox("StartListen error = " & ex.Message.ToString)
+            MsgBox("StartListen error = " & ex.Message)
         Finally
             Try
                 myTcpListener.Stop()
                 myTcpListener = Nothing
             Catch ex As Exception
-                MsgBox("StartListen error = " & ex.Message.ToString)
+                MsgBox("StartListen error = " & ex.Message)
             End Try
         End Try
     End Sub
@@ -256,7 +256,7 @@ Public Class frmMainMDI
                 End Select
             End If
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -281,10 +281,10 @@ Public Class frmMainMDI
             If frmSockMsg.ListView1.Items.Count > 2000 Then
                 frmSockMsg.ListView1.Items.Clear()
             End If
-            Dim LVI As New ListViewItem(sender.ConnectIP.ToString.Split(":")(0).ToString)
+            Dim LVI As New ListViewItem(sender.ConnectIP.Split(":")(0))
             LVI.SubItems.Add(Now.ToString("yyyy/MM/dd HH:mm:ss"))
-            If ReaderIpList.Contains(sender.ConnectIP.ToString.Split(":")(0)) Then
-                LVI.SubItems.Add(ReaderIpList(sender.ConnectIP.ToString.Split(":")(0)).ToString)
+            If ReaderIpList.Contains(sender.ConnectIP.Split(":")(0)) Then
+                LVI.SubItems.Add(ReaderIpList(sender.ConnectIP.Split(":")(0)).ToString)
             Else
                 LVI.SubItems.Add("未知名稱")
             End If
@@ -305,12 +305,12 @@ Public Class frmMainMDI
                             Try
                                 Dim sReaderBLVersion As String = Mid(newText, 13, 1) & Mid(newText, 15, 1) & Mid(newText, 17, 1) & Mid(newText, 19, 1) & Mid(newText, 21, 1) & Mid(newText, 23, 1)
                                 If sReaderBLVersion <> gBL_Version And gBL_Version <> "" Then
-                                    If Not ReaderBLList.Contains(sender.ConnectIP.ToString.Split(":")(0)) Or ReaderBLList(sender.ConnectIP.ToString.Split(":")(0)) <> gBL_Version Then
-                                        Ftp_Queue.Enqueue("UpdateBL?" & sender.ConnectIP.ToString.Split(":")(0).ToString)
-                                        If Not ReaderBLList.Contains(sender.ConnectIP.ToString.Split(":")(0)) Then
-                                            ReaderBLList.Add(sender.ConnectIP.ToString.Split(":")(0), gBL_Version)
+                                    If Not ReaderBLList.Contains(sender.ConnectIP.Split(":")(0)) Or ReaderBLList(sender.ConnectIP.Split(":")(0)) <> gBL_Version Then
+                                        Ftp_Queue.Enqueue("UpdateBL?" & sender.ConnectIP.Split(":")(0))
+                                        If Not ReaderBLList.Contains(sender.ConnectIP.Split(":")(0)) Then
+                                            ReaderBLList.Add(sender.ConnectIP.Split(":")(0), gBL_Version)
                                         Else
-                                            ReaderBLList(sender.ConnectIP.ToString.Split(":")(0)) = gBL_Version
+                                            ReaderBLList(sender.ConnectIP.Split(":")(0)) = gBL_Version
                                         End If
                                     End If
                                 End If
@@ -318,7 +318,7 @@ Public Class frmMainMDI
                             End Try
                         Case "2303" '最終封包
                             bType = "交易完成封包"
-                            Ftp_Queue.Enqueue("FinalMsg?" & sender.ConnectIP.ToString.Split(":")(0).ToString)
+                            Ftp_Queue.Enqueue("FinalMsg?" & sender.ConnectIP.Split(":")(0))
                             AddTranLog(newText)
                         Case Else
                             bType = newText.Split("?")(0)
@@ -329,10 +329,10 @@ Public Class frmMainMDI
             frmSockMsg.ListView1.Items.AddRange(New System.Windows.Forms.ListViewItem() {LVI})
             frmSockMsg.ListView1.TopItem = frmSockMsg.ListView1.Items(frmSockMsg.ListView1.Items.Count - 1)
 
-            If gLastConnInfo.Contains(sender.ConnectIP.ToString.Split(":")(0).ToString) Then
-                gLastConnInfo(sender.ConnectIP.ToString.Split(":")(0).ToString) = bType & "?" & Now.ToString("yyyy/MM/dd HH:mm:ss")
+            If gLastConnInfo.Contains(sender.ConnectIP.Split(":")(0)) Then
+                gLastConnInfo(sender.ConnectIP.Split(":")(0)) = bType & "?" & Now.ToString("yyyy/MM/dd HH:mm:ss")
             Else
-                gLastConnInfo.Add(sender.ConnectIP.ToString.Split(":")(0).ToString, bType & "?" & Now.ToString("yyyy/MM/dd HH:mm:ss"))
+                gLastConnInfo.Add(sender.ConnectIP.Split(":")(0), bType & "?" & Now.ToString("yyyy/MM/dd HH:mm:ss"))
 
             End If
         End If
@@ -374,7 +374,7 @@ Public Class frmMainMDI
             gTranFTPTime = DateValue(Now).ToString("yyyy/MM/dd") & " " & gTranTime & ":00"
             gTranBLTime = DateValue(Now).ToString("yyyy/MM/dd") & " " & gBLTime & ":00"
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Function LRC_STR(ByVal sHex As String) As String
@@ -620,7 +620,7 @@ Public Class frmMainMDI
             CreateAllTranLog()
             MsgBox("手動產生交易檔完成!", vbInformation, "成功")
         Catch ex As Exception
-            MsgBox("CreateAllTranLog error = " & ex.Message.ToString, vbCritical)
+            MsgBox("CreateAllTranLog error = " & ex.Message, vbCritical)
         End Try
     End Sub
 
@@ -707,8 +707,6 @@ Public Class frmMainMDI
     End Sub
 
     Private Sub 手動即時上傳交易檔ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 手動即時上傳交易檔ToolStripMenuItem.Click
-        Dim trycommand As Integer = 0
-
         '開始Connect
         Try
             MainForm.DisconnectAction()  '關閉之前連線

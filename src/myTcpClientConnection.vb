@@ -445,7 +445,7 @@ Public Class MyTcpClientConnection
                         '   开始异步传送
                         mobjSocket.BeginSend(sendBuffer, 0, sendBuffer.Length, SocketFlags.None, Nothing, Nothing)
                     Catch oException As Exception
-                        RaiseEvent DisConn(Now & " SendData  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
+                        RaiseEvent DisConn(Now & " SendData  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message)
                         Try
                             ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
                             Call UnLoadSocket()
@@ -461,7 +461,7 @@ Public Class MyTcpClientConnection
                         '   开始异步传送
                         mobjSocket.BeginSend(sendBuffer, 0, sendBuffer.Length, SocketFlags.None, Nothing, Nothing)
                     Catch oException As Exception
-                        RaiseEvent DisConn(Now & " SendData  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
+                        RaiseEvent DisConn(Now & " SendData  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message)
                         Try
                             ' The entry is keyed by the reader's IP, taken from the remote
                             ' endpoint, which can only be read while the socket is open, so Remove
@@ -480,7 +480,7 @@ Public Class MyTcpClientConnection
                         '   开始异步传送
                         mobjSocket.BeginSend(sendBuffer, 0, sendBuffer.Length, SocketFlags.None, Nothing, Nothing)
                     Catch oException As Exception
-                        RaiseEvent DisConn(Now & " SendData  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
+                        RaiseEvent DisConn(Now & " SendData  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message)
                         Try
                             ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))
                             Call UnLoadSocket()
@@ -538,7 +538,7 @@ Public Class MyTcpClientConnection
 
         Catch oException As Exception
             Try
-                RaiseEvent DisConn(Now & " StreamReceiver  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
+                RaiseEvent DisConn(Now & " StreamReceiver  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message)
             Catch ex2 As Exception
             End Try
             Try
@@ -574,7 +574,7 @@ Public Class MyTcpClientConnection
             Else
                 '   無論用戶端傳來的是什麼資料.
                 '   現在一定會是一個字串.
-                sRecv = System.Text.Encoding.ASCII.GetString(readBuffer, 0, iRecv).ToString
+                sRecv = System.Text.Encoding.ASCII.GetString(readBuffer, 0, iRecv)
                 RaiseEvent LineReceived(Me, sRecv)
 
                 ' 繼續展延這個非同步接收的動作
@@ -587,7 +587,7 @@ Public Class MyTcpClientConnection
             Try
                 ' Wrapped on its own so that failing to read RemoteEndPoint still lets the cleanup
                 ' below run.
-                RaiseEvent DisConn(Now & " StreamReceiver2  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
+                RaiseEvent DisConn(Now & " StreamReceiver2  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message)
             Catch ex2 As Exception
             End Try
 
@@ -637,7 +637,7 @@ Public Class MyTcpClientConnection
 
         Catch oException As Exception
             Try
-                RaiseEvent DisConn(Now & " StreamReceiver3  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message.ToString)
+                RaiseEvent DisConn(Now & " StreamReceiver3  來自 " & mobjSocket.RemoteEndPoint.ToString & " 的連線已中斷 " & oException.Message)
                 ' This shares one Try with the DisConn line, so a failure reading RemoteEndPoint
                 ' there skips Remove and UnLoadSocket.
                 ClientList.Remove(mobjSocket.RemoteEndPoint.ToString.Split(":")(0))

@@ -43,7 +43,6 @@ Public Class oFile
 
         Dim sFile As String
         Dim aFile() As String
-        Dim sExten As String
         Dim aExten() As String
         aFile = Split(thisFullFileName, "\")
         sFile = aFile(UBound(aFile))
