@@ -141,44 +141,44 @@ Public Class frmMainMDI
         End Try
 
         Try
-            Dim dInfoFtp As New DirectoryInfo(Application.StartupPath & "\RDLogTemp\")
-            If Not dInfoFtp.Exists Then
-                dInfoFtp.Create()
+            Dim dInfoRDLogTemp As New DirectoryInfo(Application.StartupPath & "\RDLogTemp\")
+            If Not dInfoRDLogTemp.Exists Then
+                dInfoRDLogTemp.Create()
             End If
-            Dim dInfoFtp2 As New DirectoryInfo(Application.StartupPath & "\BLC\")
-            If Not dInfoFtp2.Exists Then
-                dInfoFtp2.Create()
+            Dim dInfoBLC As New DirectoryInfo(Application.StartupPath & "\BLC\")
+            If Not dInfoBLC.Exists Then
+                dInfoBLC.Create()
             End If
-            Dim dInfoFtp3 As New DirectoryInfo(Application.StartupPath & "\BLC\BAK\")
-            If Not dInfoFtp3.Exists Then
-                dInfoFtp3.Create()
+            Dim dInfoBLCBak As New DirectoryInfo(Application.StartupPath & "\BLC\BAK\")
+            If Not dInfoBLCBak.Exists Then
+                dInfoBLCBak.Create()
             End If
-            Dim dInfoFtp4 As New DirectoryInfo(Application.StartupPath & "\BLC\Split\")
-            If Not dInfoFtp4.Exists Then
-                dInfoFtp4.Create()
-            End If
-            '---------------------------------------------------------
-            Dim dInfoFtp6 As New DirectoryInfo(Application.StartupPath & "\BlackList\")
-            If Not dInfoFtp6.Exists Then
-                dInfoFtp6.Create()
-            End If
-            Dim dInfoFtp4_2 As New DirectoryInfo(Application.StartupPath & "\BlackList_txt\")
-            If Not dInfoFtp4_2.Exists Then
-                dInfoFtp4_2.Create()
+            Dim dInfoBLCSplit As New DirectoryInfo(Application.StartupPath & "\BLC\Split\")
+            If Not dInfoBLCSplit.Exists Then
+                dInfoBLCSplit.Create()
             End If
             '---------------------------------------------------------
-            Dim dInfoFtp5 As New DirectoryInfo(Application.StartupPath & "\RDLog\")
-            If Not dInfoFtp5.Exists Then
-                dInfoFtp5.Create()
+            Dim dInfoBlackList As New DirectoryInfo(Application.StartupPath & "\BlackList\")
+            If Not dInfoBlackList.Exists Then
+                dInfoBlackList.Create()
             End If
-            Dim dInfoFtp7 As New DirectoryInfo(Application.StartupPath & "\Ftplog\")
-            If Not dInfoFtp7.Exists Then
-                dInfoFtp7.Create()
+            Dim dInfoBlackListTxt As New DirectoryInfo(Application.StartupPath & "\BlackList_txt\")
+            If Not dInfoBlackListTxt.Exists Then
+                dInfoBlackListTxt.Create()
+            End If
+            '---------------------------------------------------------
+            Dim dInfoRDLog As New DirectoryInfo(Application.StartupPath & "\RDLog\")
+            If Not dInfoRDLog.Exists Then
+                dInfoRDLog.Create()
+            End If
+            Dim dInfoFtplog As New DirectoryInfo(Application.StartupPath & "\Ftplog\")
+            If Not dInfoFtplog.Exists Then
+                dInfoFtplog.Create()
             End If
 
-            Dim dInfoFtp7_2 As New DirectoryInfo(Application.StartupPath & "\TaskLog\")
-            If Not dInfoFtp7_2.Exists Then
-                dInfoFtp7_2.Create()
+            Dim dInfoTaskLog As New DirectoryInfo(Application.StartupPath & "\TaskLog\")
+            If Not dInfoTaskLog.Exists Then
+                dInfoTaskLog.Create()
             End If
 
         Catch ex As Exception
@@ -651,16 +651,16 @@ Public Class frmMainMDI
             Dim cmd As New OleDbCommand(sql, emConn)
             Dim cmd2 As New OleDbCommand(sql2, iPassConn)
 
-            Dim drShift As OleDbDataReader = cmd.ExecuteReader
-            While drShift.Read()
-                objWriter.WriteLine(CDate(drShift(0)).ToString("yyyy/MM/dd HH:mm:ss") & "_" & drShift(1) & "_" & CDate(drShift(2)).ToString("yyyy/MM/dd HH:mm:ss") & "_" & drShift(3) & "_" & drShift(4) & "_" & drShift(5) & "_" & drShift(6) & "_" & drShift(7) & "_" & drShift(8) & "_" & drShift(10))
+            Dim drEMLog As OleDbDataReader = cmd.ExecuteReader
+            While drEMLog.Read()
+                objWriter.WriteLine(CDate(drEMLog(0)).ToString("yyyy/MM/dd HH:mm:ss") & "_" & drEMLog(1) & "_" & CDate(drEMLog(2)).ToString("yyyy/MM/dd HH:mm:ss") & "_" & drEMLog(3) & "_" & drEMLog(4) & "_" & drEMLog(5) & "_" & drEMLog(6) & "_" & drEMLog(7) & "_" & drEMLog(8) & "_" & drEMLog(10))
 
                 Dim cmd3 As OleDbCommand = New OleDbCommand("Update EMLog set CheckDone = 1 Where LogTime = ?", emConn2)
-                cmd3.Parameters.Add("@LogTime", OleDbType.Date).Value = CDate(drShift(0))
+                cmd3.Parameters.Add("@LogTime", OleDbType.Date).Value = CDate(drEMLog(0))
                 cmd3.ExecuteNonQuery()
                 cmd3.Dispose()
             End While
-            drShift.Close()
+            drEMLog.Close()
             cmd.Dispose()
             emConn.Close()
             emConn2.Close()
@@ -669,16 +669,16 @@ Public Class frmMainMDI
             objWriter.Close()
             objWriter.Dispose()
 
-            Dim drShift2 As OleDbDataReader = cmd2.ExecuteReader
-            While drShift2.Read()
-                objWriter2.WriteLine(CDate(drShift2(0)).ToString("yyyy/MM/dd HH:mm:ss") & "_" & drShift2(1) & "_" & CDate(drShift2(2)).ToString("yyyy/MM/dd HH:mm:ss") & "_" & drShift2(3) & "_" & drShift2(4) & "_" & drShift2(5) & "_" & drShift2(6) & "_" & drShift2(7) & "_" & drShift2(8))
+            Dim drIPassLog As OleDbDataReader = cmd2.ExecuteReader
+            While drIPassLog.Read()
+                objWriter2.WriteLine(CDate(drIPassLog(0)).ToString("yyyy/MM/dd HH:mm:ss") & "_" & drIPassLog(1) & "_" & CDate(drIPassLog(2)).ToString("yyyy/MM/dd HH:mm:ss") & "_" & drIPassLog(3) & "_" & drIPassLog(4) & "_" & drIPassLog(5) & "_" & drIPassLog(6) & "_" & drIPassLog(7) & "_" & drIPassLog(8))
 
                 Dim cmd3 As OleDbCommand = New OleDbCommand("Update IPassLog set CheckDone = 1 Where LogTime = ?", iPassConn2)
-                cmd3.Parameters.Add("@LogTime", OleDbType.Date).Value = CDate(drShift2(0))
+                cmd3.Parameters.Add("@LogTime", OleDbType.Date).Value = CDate(drIPassLog(0))
                 cmd3.ExecuteNonQuery()
                 cmd3.Dispose()
             End While
-            drShift2.Close()
+            drIPassLog.Close()
             cmd2.Dispose()
             iPassConn.Close()
             iPassConn2.Close()
