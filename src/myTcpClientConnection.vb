@@ -39,12 +39,12 @@ Public Class MyTcpClientConnection
     ''' READ_BUFFER_SIZE (1023). Each receive becomes one LineReceived string, so longer client
     ''' messages arrive over several events.
     ''' </summary>
-    Private readBuffer(1023) As Byte
+    Private readBuffer(READ_BUFFER_SIZE) As Byte
     ''' <summary>
     ''' SendData replaces this with a new array on every call, so its declared size does not limit
     ''' outgoing data.
     ''' </summary>
-    Private sendBuffer(1023) As Byte
+    Private sendBuffer(SEND_BUFFER_SIZE) As Byte
     Private strName As String
     Private strReqState As String = ""
 
