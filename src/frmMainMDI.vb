@@ -692,8 +692,6 @@ Public Class frmMainMDI
 
             StartCopyLogFile()
 
-        Catch ex As Exception
-            Throw
         Finally
             gIsCreateLog = False
             objWriter.Close()
